@@ -140,6 +140,7 @@ Public Class Form1
 
                 Dim IAT As New IAT
                 IAT.MdiParent = Me
+                IAT.Show()
 
             Case Is = "Basesettings"
                 If (childs And 2) = 0 Then
@@ -1438,6 +1439,10 @@ Public Class Form1
         br.Close()
         MsgBox("Airflow Map RPM Range importet")
 
+    End Sub
+
+    Private Sub ExitToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+        Me.Close()
     End Sub
 
     Private Sub ToolStrip1_ItemClicked(sender As Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ToolStrip1.ItemClicked

@@ -11,7 +11,7 @@ Module Module1
     End Sub
     Public Sub Sram_lesen(ByVal Adresse)
         checksumm = 0                       'clear checksumm
-        If Form1.connected() = False Then Exit Sub
+        If Form1.connected = False Then Exit Sub
         ' The address goes out high byte first, e.g. 608 gives high 2 and low 96.
         adresse_high = Adresse \ 256        'high-adresse ermitteln
         adresse_low = (Adresse And 255)     'low-adresse ermitteln
@@ -51,7 +51,7 @@ Module Module1
         Dim count As Integer
         checksumm = 0
         ' When not connected, nothing is sent and no error is raised.
-        If Form1.connected() = False Then Exit Sub
+        If Form1.connected = False Then Exit Sub
         adresse_high = adresse \ 256        'high-adresse ermitteln
         adresse_low = (adresse And 255)     'low-adresse ermitteln
 
@@ -177,5 +177,43 @@ Module Module1
         datenbuffer(14) = (Form1.Step_rpm(15) And 255)
         datenbuffer(15) = (Form1.Step_rpm(15) \ 256)
         sram_schreiben(656, datenbuffer)
+    End Sub
+    'write base settings
+    Public Sub write_block576()
+        Dim datenbuffer(15) As Byte
+        ' The layout of CommTimer2_Tick step 0, the same as the receive handler decodes.
+        datenbuffer(0) = Form1.Loadtype
+        datenbuffer(1) = Form1.MAPSensorList
+        datenbuffer(2) = Form1.tps_min
+        datenbuffer(3) = Form1.tps_max
+        datenbuffer(4) = (Form1.injektor_offset1 And 255)
+        datenbuffer(5) = Form1.injektor_offset1 \ 256
+        datenbuffer(6) = (Form1.injektor_offset2 And 255)
+        datenbuffer(7) = Form1.injektor_offset2 \ 256
+        datenbuffer(8) = (Form1.injektor_size_alt And 255)
+        datenbuffer(9) = Form1.injektor_size_alt \ 256
+        datenbuffer(10) = (Form1.injektor_size_neu And 255)
+        datenbuffer(11) = Form1.injektor_size_neu \ 256
+        datenbuffer(12) = Form1.injektor_size_corr
+        datenbuffer(13) = Form1.Airflowtype
+        datenbuffer(14) = Form1.Analog_out_max
+        sram_schreiben(576, datenbuffer)
+    End Sub
+    'write boost, cylinder and accel fuel settings
+    Public Sub write_block592()
+        Dim datenbuffer(15) As Byte
+        ' The layout of CommTimer2_Tick step 1.
+        datenbuffer(0) = Form1.booststart
+        datenbuffer(1) = Form1.Boostwert
+        datenbuffer(2) = Form1.Zylinder
+        datenbuffer(3) = Form1.Injektor_channels
+        datenbuffer(4) = Form1.Activemaps
+        datenbuffer(5) = Form1.tps_filer
+        datenbuffer(6) = Form1.tps_faktor
+        datenbuffer(7) = Form1.map_filter
+        datenbuffer(8) = Form1.map_faktor
+        datenbuffer(9) = Form1.leanout
+        datenbuffer(10) = Form1.Ign_per_cycle
+        sram_schreiben(592, datenbuffer)
     End Sub
 End Module

@@ -1,0 +1,80 @@
+Imports System.Threading
+Imports App = WindowsApplication1.My.MyProject
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the program's forms on one STA thread with its own message loop, as the program's start
+''' does, and lets a test run code on that thread.
+''' </summary>
+Friend Module Ui
+    Private host As Control
+
+    Private Sub Start()
+        If host IsNot Nothing Then Return
+        Dim ready As New ManualResetEvent(False)
+        Dim t As New Thread(Sub()
+                                host = New Control()
+                                host.CreateControl()
+                                ready.Set()
+                                Application.Run()
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        ready.WaitOne()
+    End Sub
+
+    Function Run(Of T)(f As Func(Of T)) As T
+        Start()
+        Return CType(host.Invoke(f), T)
+    End Function
+
+    Sub Run(a As Action)
+        Start()
+        host.Invoke(a)
+    End Sub
+
+    ''' <summary>Posts a step that may block in a modal dialog, without waiting for it.</summary>
+    Sub Post(a As Action)
+        Start()
+        host.BeginInvoke(a)
+    End Sub
+
+    Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 20) As Boolean
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do
+            If Run(condition) Then Return True
+            Thread.Sleep(50)
+        Loop While Now < until
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' A fresh main window, made and shown as the program's start does: the default instance of
+    ''' Form1, after the one before it (if any) is disposed.
+    ''' </summary>
+    Function NewForm1() As Form1
+        Return Run(Function()
+                       App.Forms.Form1 = Nothing
+                       Dim f As Form1 = App.Forms.Form1
+                       f.Show()
+                       Return f
+                   End Function)
+    End Function
+
+    ''' <summary>Double-clicks the tree node of that name, as a person does.</summary>
+    Function OpenNode(Of T As Form)(f As Form1, name As String) As T
+        Run(Sub()
+                Dim node As TreeNode = f.TreeView1.Nodes.Find(name, True)(0)
+                Dim handler = GetType(Form1).GetMethod("TreeView1_NodeMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                handler.Invoke(f, {f.TreeView1, New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 2, 0, 0)})
+            End Sub)
+        Return Run(Function() f.MdiChildren.OfType(Of T)().SingleOrDefault())
+    End Function
+
+    ''' <summary>Calls one of a form's own event handlers, as its control would.</summary>
+    Sub Handle(target As Object, name As String, Optional e As EventArgs = Nothing)
+        Run(Sub() target.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {target, If(e, EventArgs.Empty)}))
+    End Sub
+End Module
