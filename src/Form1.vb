@@ -252,6 +252,9 @@ Public Class Form1
             Step_rpm(m) = (m + 1) * 500
         Next
 
+        ' The port scan, which finds the unit by itself.
+        Timer2.Start()
+
     End Sub
 
     Private Sub Form1_SizeChanged(sender As Object, e As System.EventArgs) Handles Me.SizeChanged
