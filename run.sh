@@ -16,7 +16,7 @@ export LD_PRELOAD=$PWD/stubs/ptyfix/ptyfix.so MONO_IOMAP=all
 display() { if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a "$@"; fi; }
 case $mode in
   test)
-    display dotnet test tests/WindowsApplication1.Tests ;;
+    display dotnet test tests/WindowsApplication1.Tests "$@" ;;
   start)
     dotnet build -nologo -v q stubs/SerialHost
     dotnet build -nologo -v q stubs/Unit

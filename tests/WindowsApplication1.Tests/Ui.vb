@@ -12,6 +12,7 @@ Friend Module Ui
 
     Private Sub Start()
         If host IsNot Nothing Then Return
+        SerialHost.DataReceivedPump.Start()
         Dim ready As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
                                 host = New Control()
@@ -62,6 +63,20 @@ Friend Module Ui
                        Return f
                    End Function)
     End Function
+
+    ''' <summary>Clicks a button of the message box or dialog with that title, as a person does.</summary>
+    Sub Answer(title As String, button As String)
+        Dim box As Form = Nothing
+        Assert.True(Threading.SpinWait.SpinUntil(Function()
+                                                     Try
+                                                         box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Text = title AndAlso x.Visible)
+                                                     Catch ex As InvalidOperationException
+                                                     End Try
+                                                     Return box IsNot Nothing
+                                                 End Function, 20000), "no window " & title)
+        box.Invoke(Sub() box.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick())
+        Assert.True(Threading.SpinWait.SpinUntil(Function() box.IsDisposed OrElse Not box.Visible, 5000))
+    End Sub
 
     ''' <summary>Double-clicks the tree node of that name, as a person does.</summary>
     Function OpenNode(Of T As Form)(f As Form1, name As String) As T
