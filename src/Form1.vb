@@ -97,6 +97,7 @@ Public Class Form1
     Public booststart As Byte = 0   '576
     Public Step_load(15) As UInt16
     Public Step_rpm(15) As UInt16
+    Dim rpm_steps(15) As UInt16
     Public Fuelmap(255) As Byte
     Public Airflow(255) As UInt16
     Public Water_cal(15) As Byte
@@ -1138,10 +1139,11 @@ Public Class Form1
 
                 Case Is = 4
                     Dim i As Integer
+                    Array.Copy(Step_rpm, rpm_steps, 16)
                     For i = 0 To 15
                         ' Converts all 16 rpm steps back to raw counts in place. With 4 cylinders,
                         ' 3000000 / 5000 = 600. Case 5 relies on entries 8 to 15 already being
-                        ' raw, and after a write Step_rpm holds counts, not RPM.
+                        ' raw, and puts the rpm values back once it has sent them.
                         Step_rpm(i) = RPMFaktor / Step_rpm(i)
                     Next
 
@@ -1184,6 +1186,7 @@ Public Class Form1
                     settings(15) = Step_rpm(15) \ 256
 
                     Call sram_schreiben(656, settings)
+                    Array.Copy(rpm_steps, Step_rpm, 16)
 
 
                 Case 6 To 21

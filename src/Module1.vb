@@ -137,9 +137,10 @@ Module Module1
     'write rpm
     Public Sub write_rpm()
         Dim datenbuffer(15) As Byte, count As Integer
+        Dim rpm() As UInt16 = Form1.Step_rpm.Clone()
         For count = 0 To 15
-            ' The conversion overwrites Step_rpm in place, so calling write_rpm a second time
-            ' divides RPMFaktor by values that were already converted.
+            ' The conversion overwrites Step_rpm in place, and the rpm values are put back once
+            ' both blocks are sent.
             Form1.Step_rpm(count) = Form1.RPMFaktor / Form1.Step_rpm(count)
         Next count
         datenbuffer(0) = (Form1.Step_rpm(0) And 255)
@@ -177,6 +178,7 @@ Module Module1
         datenbuffer(14) = (Form1.Step_rpm(15) And 255)
         datenbuffer(15) = (Form1.Step_rpm(15) \ 256)
         sram_schreiben(656, datenbuffer)
+        Array.Copy(rpm, Form1.Step_rpm, 16)
     End Sub
     'write base settings
     Public Sub write_block576()

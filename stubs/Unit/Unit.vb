@@ -120,6 +120,8 @@ Module Unit
         Array.Copy(data, 0, frame, 4, Math.Min(16, data.Length))
         frame(20) = 13
         frame(21) = 10
+        ' A reply takes its time on the wire: 22 bytes of 10 bits at 19200 baud, about 11 ms.
+        Thread.Sleep(11)
         SyncLock sending
             port.Write(frame, 0, 22)
             port.Flush()

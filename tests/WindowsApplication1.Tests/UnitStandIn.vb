@@ -46,8 +46,9 @@ Friend Class UnitStandIn
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Run(Sub() WindowsApplication1.My.MyProject.Forms.Form1 = Nothing)
-        For Each p As Process In processes
-            p.Kill()
+        ' The unit first: without socat its port fails and it ends by itself.
+        For Each p As Process In Enumerable.Reverse(processes)
+            If Not p.HasExited Then p.Kill()
             p.WaitForExit()
         Next
         File.Delete("/dev/ttyUSB0")

@@ -69,4 +69,120 @@ Public Class UnitTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub WriteDataTwiceLeavesRpmInTheMapAndCountsInTheUnit()
+        Using unit As New UnitStandIn()
+            Dim f As Form1 = unit.Connect()
+            For pass = 1 To 2
+                Run(Sub()
+                        f.ToolStripStatusLabel3.Text = ""
+                        f.WriteDataToolStripMenuItem.PerformClick()
+                    End Sub)
+                Assert.True(WaitFor(Function() f.ToolStripStatusLabel3.Text = "Write Data Complete"))
+            Next
+            Threading.Thread.Sleep(300)
+            Dim memory As Byte() = unit.Memory(f)
+            Run(Sub()
+                    Assert.Equal(500, f.Step_rpm(0))
+                    Assert.Equal(6500, f.Step_rpm(12))
+                    Assert.Equal(8000, f.Step_rpm(15))
+                End Sub)
+            Assert.Equal(40000, Word(memory, 640))
+            Assert.Equal(3077, Word(memory, 656 + 8))
+            Assert.Equal(2500, Word(memory, 656 + 14))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MakePermanentSavesTheUnitsMemory()
+        Using unit As New UnitStandIn()
+            Dim f As Form1 = unit.Connect()
+            Dim memory As Byte() = unit.Memory(f)
+            Assert.Equal(2048, memory.Length)
+            Assert.Equal(128, memory(672 - 576))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FuelMapTrackBarSetsTheUnitsLiveTrim()
+        Using unit As New UnitStandIn("--inj", "2000")
+            Dim f As Form1 = unit.Connect()
+            Dim w As fuel1 = OpenNode(Of fuel1)(f, "Fuelmap1")
+            Run(Sub() w.TrackBar1.Value = 160)
+            Handle(w, "TrackBar1_Scroll")
+            Assert.True(WaitFor(Function() f.log_inj_adj = 25 And f.log_inj_out = 2500))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FuelMapCellReachesTheUnitAndRealtimeShowsWhatItComputes()
+        Using unit As New UnitStandIn("--rpm", "3000", "--tps", "40", "--map", "100", "--inj", "2000", "--airflow", "20")
+            Dim f As Form1 = unit.Connect()
+            ' The cell at 3000 rpm (column 6) and 40 % (row 3) to +50 %: raw 192.
+            EditorTests.TypeInto(OpenNode(Of fuel1)(f, "Fuelmap1"), 6, 3, 6, 3, "50")
+            Dim w As Realtime = OpenNode(Of Realtime)(f, "Realtime")
+            Assert.True(WaitFor(Function() w.TextBox5.Text = "3000"))
+            Assert.Equal({"3000", "100", "40", "2000", "3000", "50", "12500", "20"},
+                         Run(Function() {w.TextBox1.Text, w.TextBox2.Text, w.TextBox3.Text, w.TextBox4.Text, w.TextBox5.Text, w.TextBox6.Text, w.TextBox7.Text, w.TextBox8.Text}))
+        End Using
+    End Sub
+
+    ''' <summary>Opens an editor on a connected unit, edits it and gives back the unit's memory.</summary>
+    Private Shared Function AfterEdit(Of T As Form)(node As String, edit As Action(Of T)) As Byte()
+        Using unit As New UnitStandIn()
+            Dim f As Form1 = unit.Connect()
+            Dim w As T = OpenNode(Of T)(f, node)
+            Run(Sub() edit(w))
+            Threading.Thread.Sleep(300)
+            Return unit.Memory(f)
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub MapSensorApplyWritesBothBlocks()
+        Dim memory As Byte() = AfterEdit(Of MapSensor)("map", Sub(w)
+                                                                  w.ComboBox1.SelectedIndex = 1
+                                                                  w.Button1.PerformClick()
+                                                              End Sub)
+        Assert.Equal(400, Word(memory, 1620))
+        Assert.Equal(25, memory(1616 - 576 + 6))
+        Assert.Equal(1, memory(577 - 576))
+    End Sub
+
+    <Fact>
+    Public Sub BasesettingsApplyWritesBothBlocks()
+        Dim memory As Byte() = AfterEdit(Of Settings)("Basesettings", Sub(w)
+                                                                          w.TextBox1.Text = "4"
+                                                                          w.TextBox7.Text = "550"
+                                                                          w.Button1.PerformClick()
+                                                                      End Sub)
+        Assert.Equal(550, Word(memory, 586))
+        Assert.Equal(4, memory(592 - 576 + 2))
+    End Sub
+
+    <Fact>
+    Public Sub TpsApplyWritesItsBlock()
+        Dim memory As Byte() = AfterEdit(Of TPSSensor)("TPS", Sub(w)
+                                                                  w.TextBox1.Text = "500"
+                                                                  w.Button1.PerformClick()
+                                                              End Sub)
+        Assert.Equal(25, memory(578 - 576))
+    End Sub
+
+    <Fact>
+    Public Sub AccelFuelApplyWritesItsBlock()
+        Dim memory As Byte() = AfterEdit(Of Accel_Fuel)("ACCELFuel", Sub(w)
+                                                                         w.TextBox5.Text = "3"
+                                                                         w.Button1.PerformClick()
+                                                                     End Sub)
+        Assert.Equal(3, memory(592 - 576 + 9))
+    End Sub
+
+    <Fact>
+    Public Sub AirflowCellWritesItsMapRow()
+        Dim memory As Byte() = AfterEdit(Of Airflowout)("Airflow", Sub(w) EditorTests.TypeInto(w, 11, 2, 11, 2, "25"))
+        Assert.Equal(10000, Word(memory, 944 + 32 + 4))
+        Assert.Equal(12500, Word(memory, 944 + 32 + 2))
+    End Sub
+
 End Class
