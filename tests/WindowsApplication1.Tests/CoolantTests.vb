@@ -21,16 +21,6 @@ Public Class CoolantTests
         Return Run(Function() w.Chart1.Series("Series1").Points.Select(Function(p) Math.Round(p.YValues(0), 2)).ToArray())
     End Function
 
-    Private Shared Sub Mark(w As Coolant, col1 As Integer, col2 As Integer)
-        Dim left As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
-        Handle(w, "DataGridView1_CellMouseDown", New DataGridViewCellMouseEventArgs(col1, 1, 0, 0, left))
-        Handle(w, "DataGridView1_CellMouseUp", New DataGridViewCellMouseEventArgs(col2, 1, 0, 0, left))
-    End Sub
-
-    Private Shared Sub Key(w As Coolant, c As Char)
-        Handle(w, "TextBox1_KeyPress", New KeyPressEventArgs(c))
-    End Sub
-
     <Fact>
     Public Sub ShowsTheVoltageRowAndItsCurve()
         Dim w As Coolant = Open()
@@ -45,7 +35,7 @@ Public Class CoolantTests
     <Fact>
     Public Sub VoltageTypedWithEnterChangesTheRangeAndTheCurve()
         Dim w As Coolant = Open()
-        Mark(w, 3, 5)
+        Mark(w, 3, 1, 5, 1)
         Run(Sub() w.TextBox1.Text = "2.5")
         Key(w, ChrW(13))
         Assert.Equal({"2.50", "2.50", "2.50", "0.98"}, {Cell(w, 3), Cell(w, 4), Cell(w, 5), Cell(w, 6)})
@@ -56,12 +46,12 @@ Public Class CoolantTests
     <Fact>
     Public Sub PlusAndMinusStepTheRangeByATenthOfAVolt()
         Dim w As Coolant = Open()
-        Mark(w, 2, 3)
+        Mark(w, 2, 1, 3, 1)
         Key(w, "+"c)
         Key(w, "+"c)
         Assert.Equal({"0.40", "0.59"}, {Cell(w, 2), Cell(w, 3)})
         Assert.Equal(20, Run(Function() Form1Of(w).Water_cal(1)))
-        Mark(w, 1, 1)
+        Mark(w, 1, 1, 1, 1)
         Key(w, "-"c)
         Assert.Equal("0.00", Cell(w, 1))
         Assert.Equal(0.59, Curve(w)(2))
@@ -70,13 +60,13 @@ Public Class CoolantTests
     <Fact>
     Public Sub CalcRowFillsBetweenTheEnds()
         Dim w As Coolant = Open()
-        Mark(w, 2, 2)
+        Mark(w, 2, 1, 2, 1)
         Run(Sub() w.TextBox1.Text = "1")
         Key(w, ChrW(13))
-        Mark(w, 6, 6)
+        Mark(w, 6, 1, 6, 1)
         Run(Sub() w.TextBox1.Text = "2")
         Key(w, ChrW(13))
-        Mark(w, 2, 6)
+        Mark(w, 2, 1, 6, 1)
         Run(Sub() w.CalcRowToolStripMenuItem.PerformClick())
         Assert.Equal({"1.25", "1.50", "1.75"}, {Cell(w, 3), Cell(w, 4), Cell(w, 5)})
         Assert.Equal(76, Run(Function() Form1Of(w).Water_cal(3)))

@@ -4,18 +4,6 @@
 ''' </summary>
 Public Class EditorTests
 
-    Private Shared Function Click(col As Integer, row As Integer) As DataGridViewCellMouseEventArgs
-        Return New DataGridViewCellMouseEventArgs(col, row, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-    End Function
-
-    ''' <summary>Selects the cells from one corner to the other and types text with Enter.</summary>
-    Friend Shared Sub TypeInto(w As Form, col1 As Integer, row1 As Integer, col2 As Integer, row2 As Integer, text As String)
-        Handle(w, "DataGridView1_CellMouseDown", Click(col1, row1))
-        Handle(w, "DataGridView1_CellMouseUp", Click(col2, row2))
-        Run(Sub() CType(w.Controls("TextBox1"), TextBox).Text = text)
-        Handle(w, "TextBox1_KeyPress", New KeyPressEventArgs(ChrW(13)))
-    End Sub
-
     <Fact>
     Public Sub BasesettingsOpensOnceAndApplyStoresTheSettings()
         Dim f As Form1 = NewForm1()

@@ -88,6 +88,46 @@ Friend Module Ui
         Return Run(Function() f.MdiChildren.OfType(Of T)().SingleOrDefault())
     End Function
 
+    ''' <summary>
+    ''' Types a full path into the open file dialog's File name box and presses Return, as a
+    ''' person does; an empty path cancels the dialog with Escape.
+    ''' </summary>
+    Sub ChooseFile(path As String)
+        Assert.True(Threading.SpinWait.SpinUntil(Function()
+                                                     Try
+                                                         Return Application.OpenForms.Cast(Of Form)().Any(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible)
+                                                     Catch ex As InvalidOperationException
+                                                         Return False
+                                                     End Try
+                                                 End Function, 20000), "no file dialog")
+        Threading.Thread.Sleep(500)
+        If path <> "" Then Xdotool("type", "--delay", "2", path)
+        Xdotool("key", If(path = "", "Escape", "Return"))
+    End Sub
+
+    Private Sub Xdotool(ParamArray args As String())
+        Process.Start("xdotool", String.Join(" ", args.Select(Function(a) """" & a & """"))).WaitForExit()
+    End Sub
+
+    ''' <summary>Presses the left button on one grid cell and releases it on another.</summary>
+    Sub Mark(w As Form, col1 As Integer, row1 As Integer, col2 As Integer, row2 As Integer)
+        Dim left As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
+        Handle(w, "DataGridView1_CellMouseDown", New DataGridViewCellMouseEventArgs(col1, row1, 0, 0, left))
+        Handle(w, "DataGridView1_CellMouseUp", New DataGridViewCellMouseEventArgs(col2, row2, 0, 0, left))
+    End Sub
+
+    ''' <summary>A key typed into the window's edit box.</summary>
+    Sub Key(w As Form, c As Char)
+        Handle(w, "TextBox1_KeyPress", New KeyPressEventArgs(c))
+    End Sub
+
+    ''' <summary>Marks the cells from one corner to the other and types text with Enter.</summary>
+    Sub TypeInto(w As Form, col1 As Integer, row1 As Integer, col2 As Integer, row2 As Integer, text As String)
+        Mark(w, col1, row1, col2, row2)
+        Run(Sub() CType(w.Controls("TextBox1"), TextBox).Text = text)
+        Key(w, ChrW(13))
+    End Sub
+
     ''' <summary>Calls one of a form's own event handlers, as its control would.</summary>
     Sub Handle(target As Object, name As String, Optional e As EventArgs = Nothing)
         Run(Sub() target.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {target, If(e, EventArgs.Empty)}))

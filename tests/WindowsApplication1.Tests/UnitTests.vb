@@ -119,7 +119,7 @@ Public Class UnitTests
         Using unit As New UnitStandIn("--rpm", "3000", "--tps", "40", "--map", "100", "--inj", "2000", "--airflow", "20")
             Dim f As Form1 = unit.Connect()
             ' The cell at 3000 rpm (column 6) and 40 % (row 3) to +50 %: raw 192.
-            EditorTests.TypeInto(OpenNode(Of fuel1)(f, "Fuelmap1"), 6, 3, 6, 3, "50")
+            TypeInto(OpenNode(Of fuel1)(f, "Fuelmap1"), 6, 3, 6, 3, "50")
             Dim w As Realtime = OpenNode(Of Realtime)(f, "Realtime")
             Assert.True(WaitFor(Function() w.TextBox5.Text = "3000"))
             Assert.Equal({"3000", "100", "40", "2000", "3000", "50", "12500", "20"},
@@ -180,7 +180,7 @@ Public Class UnitTests
 
     <Fact>
     Public Sub AirflowCellWritesItsMapRow()
-        Dim memory As Byte() = AfterEdit(Of Airflowout)("Airflow", Sub(w) EditorTests.TypeInto(w, 11, 2, 11, 2, "25"))
+        Dim memory As Byte() = AfterEdit(Of Airflowout)("Airflow", Sub(w) TypeInto(w, 11, 2, 11, 2, "25"))
         Assert.Equal(10000, Word(memory, 944 + 32 + 4))
         Assert.Equal(12500, Word(memory, 944 + 32 + 2))
     End Sub
