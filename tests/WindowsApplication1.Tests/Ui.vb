@@ -65,7 +65,7 @@ Friend Module Ui
     End Function
 
     ''' <summary>Clicks a button of the message box or dialog with that title, as a person does.</summary>
-    Sub Answer(title As String, button As String)
+    Sub Answer(title As String, button As String, Optional input As String = Nothing)
         Dim box As Form = Nothing
         Assert.True(Threading.SpinWait.SpinUntil(Function()
                                                      Try
@@ -74,7 +74,10 @@ Friend Module Ui
                                                      End Try
                                                      Return box IsNot Nothing
                                                  End Function, 20000), "no window " & title)
-        box.Invoke(Sub() box.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick())
+        box.Invoke(Sub()
+                       If input IsNot Nothing Then box.Controls.OfType(Of TextBox)().First().Text = input
+                       box.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
+                   End Sub)
         Assert.True(Threading.SpinWait.SpinUntil(Function() box.IsDisposed OrElse Not box.Visible, 5000))
     End Sub
 
