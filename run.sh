@@ -12,7 +12,7 @@ fi
 mode=${1:-start}
 shift || true
 gcc -shared -fPIC -o stubs/ptyfix/ptyfix.so stubs/ptyfix/ptyfix.c -ldl
-export LD_PRELOAD=$PWD/stubs/ptyfix/ptyfix.so MONO_IOMAP=all
+export LD_PRELOAD=$PWD/stubs/ptyfix/ptyfix.so
 display() { if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a "$@"; fi; }
 case $mode in
   test)

@@ -172,17 +172,33 @@ Module Unit
 
     ''' <summary>
     ''' The bootloader: 1016 blocks of 128 bytes, each answered with 6; then the image is written
-    ''' to its file and the unit answers frames again.
+    ''' to its file and the unit answers frames again. A block that stops short for more than
+    ''' 200 ms is dropped, so the program's port scan, which probes every port once a second, does
+    ''' not end up in the image.
     ''' </summary>
     Private Sub TakeFirmware()
+        Dim block(127) As Byte
+        Dim got As Integer = 0
+        Dim last As Date = Now
         Using image As New MemoryStream()
-            For block = 1 To 1016
-                image.Write(ReadBytes(128), 0, 128)
-                SyncLock sending
-                    port.WriteByte(6)
-                    port.Flush()
-                End SyncLock
-            Next
+            While image.Length < 1016 * 128
+                Dim n As Integer = port.Read(block, got, 128 - got)
+                If n = 0 Then End
+                If (Now - last).TotalMilliseconds > 200 And got > 0 Then
+                    Array.Copy(block, got, block, 0, n)
+                    got = 0
+                End If
+                last = Now
+                got += n
+                If got = 128 Then
+                    image.Write(block, 0, 128)
+                    got = 0
+                    SyncLock sending
+                        port.WriteByte(6)
+                        port.Flush()
+                    End SyncLock
+                End If
+            End While
             File.WriteAllBytes(imageFile, image.ToArray())
         End Using
         bootloader = False

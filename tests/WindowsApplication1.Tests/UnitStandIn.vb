@@ -18,6 +18,10 @@ Friend Class UnitStandIn
         Start("socat", $"pty,raw,echo=0,link=/dev/ttyUSB0 pty,raw,echo=0,link={Folder}/port")
         Assert.True(SpinWait.SpinUntil(Function() File.Exists("/dev/ttyUSB0") And File.Exists(Folder & "/port"), 5000))
         Start("mono", $"""{Path.Combine(AppContext.BaseDirectory, "Unit.exe")}"" {Folder}/port {Folder}/eeprom.bin --image {Folder}/firmware.bin {String.Join(" ", args)}")
+        ' The program runs in the unit's folder, where COM4 (Firmwareupdate's recovery port) is the
+        ' unit too, as run.sh start has it.
+        Process.Start("ln", $"-s /dev/ttyUSB0 {Folder}/COM4").WaitForExit()
+        Directory.SetCurrentDirectory(Folder)
         Thread.Sleep(1000)
     End Sub
 

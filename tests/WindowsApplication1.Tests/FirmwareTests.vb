@@ -1,0 +1,87 @@
+Imports System.IO
+Imports App = WindowsApplication1.My.MyProject
+
+''' <summary>Device > Firmwareupdate, against the unit stand-in's bootloader.</summary>
+Public Class FirmwareTests
+
+    Private Shared Function OpenWindow(f As Form1) As Firmwareupdate
+        Run(Sub() f.FirmwareupdateToolStripMenuItem.PerformClick())
+        Return Run(Function() App.Forms.Firmwareupdate)
+    End Function
+
+    Private Shared Function BinFile(size As Integer) As Byte()
+        Dim data(size - 1) As Byte
+        Call New Random(size).NextBytes(data)
+        Return data
+    End Function
+
+    Private Shared Sub Load(w As Firmwareupdate, data As Byte())
+        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".bin")
+        IO.File.WriteAllBytes(file, data)
+        Post(Sub() w.Button1.PerformClick())
+        ChooseFile(file)
+    End Sub
+
+    ''' <summary>The file, then &amp;HFF up to 130048 bytes.</summary>
+    Private Shared Function Padded(data As Byte()) As Byte()
+        Return data.Concat(Enumerable.Repeat(CByte(&HFF), 130048 - data.Length)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub OpensWithTheMainWindowDisabledAndClosingGivesItBack()
+        Dim f As Form1 = NewForm1()
+        Dim w As Firmwareupdate = OpenWindow(f)
+        Run(Sub()
+                Assert.True(w.Visible)
+                Assert.False(f.Enabled)
+                Assert.False(f.Timer2.Enabled)
+                w.Close()
+                Assert.True(f.Enabled)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FileOverTheLimitIsRefused()
+        Dim w As Firmwareupdate = OpenWindow(NewForm1())
+        Load(w, BinFile(130049))
+        Answer("Error", "OK")
+        Run(Sub() w.Close())
+    End Sub
+
+    <Fact>
+    Public Sub StartUpdateSendsTheFileToAConnectedUnit()
+        Using unit As New UnitStandIn()
+            Dim w As Firmwareupdate = OpenWindow(unit.Connect())
+            Dim data As Byte() = BinFile(1000)
+            Load(w, data)
+            Post(Sub() w.Button2.PerformClick())
+            Assert.True(WaitFor(Function() w.Label2.Text = "Complete", 120))
+            Assert.Equal(Padded(data), File.ReadAllBytes(unit.Folder & "/firmware.bin"))
+            ' Closing gives back the main window and its connection to the unit.
+            Dim f As Form1 = Run(Function() App.Forms.Form1)
+            Run(Sub()
+                    w.Close()
+                    Assert.True(f.Enabled)
+                    f.ToolStripStatusLabel2.Text = ""
+                    f.ConnectToolStripMenuItem.PerformClick()
+                End Sub)
+            Answer("Question", "No")
+            Assert.True(WaitFor(Function() f.ToolStripStatusLabel2.Text.StartsWith("Stand-in unit")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RecoveryUpdateSendsTheFileToAUnitInRecovery()
+        Using unit As New UnitStandIn("--recovery")
+            Dim w As Firmwareupdate = OpenWindow(NewForm1())
+            Assert.Equal("COM4", Run(Function() w.SerialPort1.PortName))
+            Dim data As Byte() = BinFile(300)
+            Load(w, data)
+            Post(Sub() w.Button3.PerformClick())
+            Assert.True(WaitFor(Function() w.Label2.Text = "Complete", 120))
+            Assert.Equal(Padded(data), File.ReadAllBytes(unit.Folder & "/firmware.bin"))
+            Run(Sub() w.Close())
+        End Using
+    End Sub
+
+End Class
