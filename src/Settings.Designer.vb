@@ -171,7 +171,7 @@ Partial Class Settings
         'Label8
         '
         Me.Label8.AutoSize = True
-        Me.Label8.Location = New System.Drawing.Point(8, 195)
+        Me.Label8.Location = New System.Drawing.Point(260, 13)
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New System.Drawing.Size(108, 13)
         Me.Label8.TabIndex = 14
@@ -179,7 +179,7 @@ Partial Class Settings
         '
         'TextBox7
         '
-        Me.TextBox7.Location = New System.Drawing.Point(130, 192)
+        Me.TextBox7.Location = New System.Drawing.Point(382, 10)
         Me.TextBox7.Name = "TextBox7"
         Me.TextBox7.Size = New System.Drawing.Size(120, 20)
         Me.TextBox7.TabIndex = 15
@@ -187,7 +187,7 @@ Partial Class Settings
         'Label9
         '
         Me.Label9.AutoSize = True
-        Me.Label9.Location = New System.Drawing.Point(8, 221)
+        Me.Label9.Location = New System.Drawing.Point(260, 39)
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(120, 13)
         Me.Label9.TabIndex = 16
@@ -195,7 +195,7 @@ Partial Class Settings
         '
         'TextBox8
         '
-        Me.TextBox8.Location = New System.Drawing.Point(130, 218)
+        Me.TextBox8.Location = New System.Drawing.Point(382, 36)
         Me.TextBox8.Name = "TextBox8"
         Me.TextBox8.Size = New System.Drawing.Size(120, 20)
         Me.TextBox8.TabIndex = 17
@@ -203,7 +203,7 @@ Partial Class Settings
         'Label10
         '
         Me.Label10.AutoSize = True
-        Me.Label10.Location = New System.Drawing.Point(8, 247)
+        Me.Label10.Location = New System.Drawing.Point(260, 65)
         Me.Label10.Name = "Label10"
         Me.Label10.Size = New System.Drawing.Size(78, 13)
         Me.Label10.TabIndex = 18
@@ -211,7 +211,7 @@ Partial Class Settings
         '
         'TextBox9
         '
-        Me.TextBox9.Location = New System.Drawing.Point(130, 244)
+        Me.TextBox9.Location = New System.Drawing.Point(382, 62)
         Me.TextBox9.Name = "TextBox9"
         Me.TextBox9.Size = New System.Drawing.Size(120, 20)
         Me.TextBox9.TabIndex = 19
@@ -219,7 +219,7 @@ Partial Class Settings
         'Label11
         '
         Me.Label11.AutoSize = True
-        Me.Label11.Location = New System.Drawing.Point(8, 273)
+        Me.Label11.Location = New System.Drawing.Point(260, 91)
         Me.Label11.Name = "Label11"
         Me.Label11.Size = New System.Drawing.Size(90, 13)
         Me.Label11.TabIndex = 20
@@ -227,7 +227,7 @@ Partial Class Settings
         '
         'TextBox10
         '
-        Me.TextBox10.Location = New System.Drawing.Point(130, 270)
+        Me.TextBox10.Location = New System.Drawing.Point(382, 88)
         Me.TextBox10.Name = "TextBox10"
         Me.TextBox10.Size = New System.Drawing.Size(120, 20)
         Me.TextBox10.TabIndex = 21
@@ -235,7 +235,7 @@ Partial Class Settings
         'Label12
         '
         Me.Label12.AutoSize = True
-        Me.Label12.Location = New System.Drawing.Point(8, 299)
+        Me.Label12.Location = New System.Drawing.Point(260, 117)
         Me.Label12.Name = "Label12"
         Me.Label12.Size = New System.Drawing.Size(72, 13)
         Me.Label12.TabIndex = 22
@@ -243,7 +243,7 @@ Partial Class Settings
         '
         'TextBox11
         '
-        Me.TextBox11.Location = New System.Drawing.Point(130, 296)
+        Me.TextBox11.Location = New System.Drawing.Point(382, 114)
         Me.TextBox11.Name = "TextBox11"
         Me.TextBox11.Size = New System.Drawing.Size(120, 20)
         Me.TextBox11.TabIndex = 23
@@ -251,7 +251,7 @@ Partial Class Settings
         'Label13
         '
         Me.Label13.AutoSize = True
-        Me.Label13.Location = New System.Drawing.Point(8, 325)
+        Me.Label13.Location = New System.Drawing.Point(260, 143)
         Me.Label13.Name = "Label13"
         Me.Label13.Size = New System.Drawing.Size(72, 13)
         Me.Label13.TabIndex = 24
@@ -259,7 +259,7 @@ Partial Class Settings
         '
         'TextBox12
         '
-        Me.TextBox12.Location = New System.Drawing.Point(130, 322)
+        Me.TextBox12.Location = New System.Drawing.Point(382, 140)
         Me.TextBox12.Name = "TextBox12"
         Me.TextBox12.Size = New System.Drawing.Size(120, 20)
         Me.TextBox12.TabIndex = 25
@@ -267,7 +267,7 @@ Partial Class Settings
         'Label14
         '
         Me.Label14.AutoSize = True
-        Me.Label14.Location = New System.Drawing.Point(8, 351)
+        Me.Label14.Location = New System.Drawing.Point(260, 169)
         Me.Label14.Name = "Label14"
         Me.Label14.Size = New System.Drawing.Size(72, 13)
         Me.Label14.TabIndex = 26
@@ -275,16 +275,16 @@ Partial Class Settings
         '
         'TextBox13
         '
-        Me.TextBox13.Location = New System.Drawing.Point(130, 348)
+        Me.TextBox13.Location = New System.Drawing.Point(382, 166)
         Me.TextBox13.Name = "TextBox13"
         Me.TextBox13.Size = New System.Drawing.Size(120, 20)
         Me.TextBox13.TabIndex = 27
         '
         'Button1
         '
-        Me.Button1.Location = New System.Drawing.Point(8, 374)
+        Me.Button1.Location = New System.Drawing.Point(8, 192)
         Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(242, 24)
+        Me.Button1.Size = New System.Drawing.Size(494, 24)
         Me.Button1.TabIndex = 28
         Me.Button1.Text = "Apply"
         Me.Button1.UseVisualStyleBackColor = True
@@ -293,7 +293,7 @@ Partial Class Settings
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(262, 408)
+        Me.ClientSize = New System.Drawing.Size(512, 226)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.TextBox13)
         Me.Controls.Add(Me.Label14)
