@@ -59,14 +59,9 @@ Public Class FirmwareTests
             Assert.Equal(Padded(data), File.ReadAllBytes(unit.Folder & "/firmware.bin"))
             ' Closing gives back the main window and its connection to the unit.
             Dim f As Form1 = Run(Function() App.Forms.Form1)
-            Run(Sub()
-                    w.Close()
-                    Assert.True(f.Enabled)
-                    f.ToolStripStatusLabel2.Text = ""
-                    f.ConnectToolStripMenuItem.PerformClick()
-                End Sub)
-            Answer("Question", "No")
-            Assert.True(WaitFor(Function() f.ToolStripStatusLabel2.Text.StartsWith("Stand-in unit")))
+            Run(Sub() w.Close())
+            Assert.True(Run(Function() f.Enabled))
+            unit.ProbeAgain(f)
         End Using
     End Sub
 

@@ -40,6 +40,16 @@ Friend Class UnitStandIn
         Return f
     End Function
 
+    ''' <summary>Device > Connect on a connected unit: the probe is answered again.</summary>
+    Public Sub ProbeAgain(f As Form1)
+        Run(Sub()
+                f.ToolStripStatusLabel2.Text = ""
+                f.ConnectToolStripMenuItem.PerformClick()
+            End Sub)
+        Answer("Question", "No")
+        Assert.True(WaitFor(Function() f.ToolStripStatusLabel2.Text.StartsWith("Stand-in unit")))
+    End Sub
+
     ''' <summary>The unit's memory (addresses 576 to 2623), as Make permanent saves it.</summary>
     Public Function Memory(f As Form1) As Byte()
         File.Delete(Folder & "/eeprom.bin")

@@ -34,13 +34,8 @@ Public Class UnitTests
     Public Sub ConnectProbesTheUnitAgain()
         Using unit As New UnitStandIn()
             Dim f As Form1 = unit.Connect()
-            Run(Sub()
-                    f.ToolStripStatusLabel2.Text = ""
-                    f.ToolStripComboBox1.Text = "/dev/ttyUSB0"
-                    f.ConnectToolStripMenuItem.PerformClick()
-                End Sub)
-            Answer("Question", "No")
-            Assert.True(WaitFor(Function() f.ToolStripStatusLabel2.Text.StartsWith("Stand-in unit")))
+            Run(Sub() f.ToolStripComboBox1.Text = "/dev/ttyUSB0")
+            unit.ProbeAgain(f)
         End Using
     End Sub
 
