@@ -34,7 +34,7 @@ Public Class Firmwareupdate
         ' Closed before Form1 reopens its port, which may have the same name.
         SerialPort1.Close()
         Form1.Enabled = True
-        If Form1.connected = 1 Then
+        If Form1.connected = 1 And Not Form1.SerialPort1.IsOpen Then
             Form1.SerialPort1.Open()
         End If
     End Sub

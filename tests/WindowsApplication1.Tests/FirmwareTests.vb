@@ -29,15 +29,19 @@ Public Class FirmwareTests
 
     <Fact>
     Public Sub OpensWithTheMainWindowDisabledAndClosingGivesItBack()
-        Dim f As Form1 = NewForm1()
-        Dim w As Firmwareupdate = OpenWindow(f)
-        Run(Sub()
-                Assert.True(w.Visible)
-                Assert.False(f.Enabled)
-                Assert.False(f.Timer2.Enabled)
-                w.Close()
-                Assert.True(f.Enabled)
-            End Sub)
+        Using unit As New UnitStandIn()
+            Dim f As Form1 = unit.Connect()
+            Dim w As Firmwareupdate = OpenWindow(f)
+            Run(Sub()
+                    Assert.True(w.Visible)
+                    Assert.False(f.Enabled)
+                    Assert.False(f.Timer2.Enabled)
+                    w.Close()
+                    Assert.True(f.Enabled)
+                    f.ReadDataToolStripMenuItem.PerformClick()
+                End Sub)
+            Assert.True(WaitFor(Function() f.ToolStripStatusLabel3.Text = "Read Data Complete"))
+        End Using
     End Sub
 
     <Fact>
