@@ -16,9 +16,10 @@ export LD_PRELOAD=$PWD/stubs/ptyfix/ptyfix.so
 display() { if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a "$@"; fi; }
 case $mode in
   test)
-    # The tests start unit stand-ins of their own; none outlives the run.
-    trap 'pkill -f "WindowsApplication1.Tests/bin/.*/Unit.exe" || true; pkill -f "socat .*link=/dev/ttyUSB0" || true; rm -f /dev/ttyUSB0' EXIT
-    display dotnet test tests/WindowsApplication1.Tests "$@" ;;
+    # The tests start unit stand-ins of their own. The run has a PID namespace of its own, whose
+    # processes all end when it ends; their port goes with them.
+    trap 'rm -f /dev/ttyUSB0' EXIT
+    display unshare --pid --kill-child --mount-proc dotnet test tests/WindowsApplication1.Tests "$@" ;;
   start)
     dotnet build -nologo -v q stubs/SerialHost
     dotnet build -nologo -v q stubs/Unit

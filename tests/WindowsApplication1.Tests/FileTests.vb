@@ -2,10 +2,18 @@ Imports System.IO
 
 ''' <summary>The File and View menus of the main window, with files that the tests make.</summary>
 Public Class FileTests
+    Implements IDisposable
 
-    Private Shared Function TempFile(extension As String) As String
-        Return Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & extension)
+    Private ReadOnly files As New List(Of String)
+
+    Private Function TempFile(extension As String) As String
+        files.Add(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & extension))
+        Return files.Last()
     End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        files.ForEach(AddressOf File.Delete)
+    End Sub
 
     <Fact>
     Public Sub SaveThenOpenGivesBackTheSettingsAxesAndMaps()

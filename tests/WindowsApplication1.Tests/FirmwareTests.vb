@@ -3,6 +3,10 @@ Imports App = WindowsApplication1.My.MyProject
 
 ''' <summary>Device > Firmwareupdate, against the unit stand-in's bootloader.</summary>
 Public Class FirmwareTests
+    Implements IDisposable
+
+    ''' <summary>The .bin file of the test, if any.</summary>
+    Private firmwareFile As String
 
     Private Shared Function OpenWindow(f As Form1) As Firmwareupdate
         Run(Sub() f.FirmwareupdateToolStripMenuItem.PerformClick())
@@ -15,11 +19,15 @@ Public Class FirmwareTests
         Return data
     End Function
 
-    Private Shared Sub Load(w As Firmwareupdate, data As Byte())
-        Dim file As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".bin")
-        IO.File.WriteAllBytes(file, data)
+    Private Sub Load(w As Firmwareupdate, data As Byte())
+        firmwareFile = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".bin")
+        File.WriteAllBytes(firmwareFile, data)
         Post(Sub() w.Button1.PerformClick())
-        ChooseFile(file)
+        ChooseFile(firmwareFile)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If firmwareFile IsNot Nothing Then File.Delete(firmwareFile)
     End Sub
 
     ''' <summary>The file, then &amp;HFF up to 130048 bytes.</summary>

@@ -66,5 +66,6 @@ Friend Class UnitStandIn
             p.WaitForExit()
         Next
         File.Delete("/dev/ttyUSB0")
+        Directory.Delete(Folder, True)
     End Sub
 End Class
