@@ -143,6 +143,8 @@ Public Class Coolant
         If startrow = 0 Or startcol = 0 Then Exit Sub
         Dim t As Single
         Dim k As Integer = Asc(e.KeyChar)
+        ' Text that is not a number stays in the box to be corrected.
+        If (k = 13 Or k = 43 Or k = 45) And Not IsNumeric(TextBox1.Text) Then Exit Sub
         If k = 13 Then
             ' After a + or - press the cells already hold the stepped values, so Enter only closes
             ' the box.
@@ -160,10 +162,10 @@ Public Class Coolant
                 ' just added.
                 Chart1.Series("Series1").Points.Clear()
                 For i = 0 To 15
-                    ' This is the inverse of the load scaling, truncated by Int. For example, 2.50
-                    ' V gives 127, not 128. The whole row is re-read, so every step is rewritten,
-                    ' not only the edited range.
-                    Form1.Water_cal(i) = Int(51.0 * DataGridView1.Rows(1).Cells(i + 1).Value)
+                    ' This is the inverse of the load scaling, rounded. For example, 2.50 V gives
+                    ' 128. The whole row is re-read from its two-decimal text, and rounding gives
+                    ' each unedited step back its own byte.
+                    Form1.Water_cal(i) = CInt(51.0 * DataGridView1.Rows(1).Cells(i + 1).Value)
                     t = DataGridView1.Rows(1).Cells(i + 1).Value
                     Chart1.Series("Series1").Points.AddXY(CType(xpos(i), Double), CType(t, Double))
                     Chart1.Series("Series1").Points(i).Color = Color.Red
@@ -189,7 +191,7 @@ Public Class Coolant
             Next
             Chart1.Series("Series1").Points.Clear()
             For i = 0 To 15
-                Form1.Water_cal(i) = Int(51.0 * DataGridView1.Rows(1).Cells(i + 1).Value)
+                Form1.Water_cal(i) = CInt(51.0 * DataGridView1.Rows(1).Cells(i + 1).Value)
                 t = DataGridView1.Rows(1).Cells(i + 1).Value
                 Chart1.Series("Series1").Points.AddXY(CType(xpos(i), Double), CType(t, Double))
                 Chart1.Series("Series1").Points(i).Color = Color.Red
@@ -207,7 +209,7 @@ Public Class Coolant
             Next
             Chart1.Series("Series1").Points.Clear()
             For i = 0 To 15
-                Form1.Water_cal(i) = Int(51.0 * DataGridView1.Rows(1).Cells(i + 1).Value)
+                Form1.Water_cal(i) = CInt(51.0 * DataGridView1.Rows(1).Cells(i + 1).Value)
                 t = DataGridView1.Rows(1).Cells(i + 1).Value
                 Chart1.Series("Series1").Points.AddXY(CType(xpos(i), Double), CType(t, Double))
                 Chart1.Series("Series1").Points(i).Color = Color.Red
@@ -230,9 +232,9 @@ Public Class Coolant
     End Sub
 
     Private Sub CalcRowToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CalcRowToolStripMenuItem.Click
-        ' This refuses a range that starts in the label column or the temperature row and reaches
-        ' past it.
-        If startrow = 0 And endrow > 0 Or startcol = 0 And endcol > 0 Then
+        ' This refuses a range that starts in the label column, or in the temperature row and
+        ' reaches past it.
+        If startrow = 0 And endrow > 0 Or startcol = 0 Then
             MsgBox("Mark only Load or Data Range!", MsgBoxStyle.Information, "Error")
             TextBox1.Text = ""
             TextBox1.Visible = False
@@ -259,7 +261,7 @@ Public Class Coolant
         Next
         Chart1.Series("Series1").Points.Clear()
         For i = 0 To 15
-            Form1.Water_cal(i) = Int(51.0 * DataGridView1.Rows(1).Cells(i + 1).Value)
+            Form1.Water_cal(i) = CInt(51.0 * DataGridView1.Rows(1).Cells(i + 1).Value)
             t = DataGridView1.Rows(1).Cells(i + 1).Value
             Chart1.Series("Series1").Points.AddXY(CType(xpos(i), Double), CType(t, Double))
             Chart1.Series("Series1").Points(i).Color = Color.Red

@@ -25,6 +25,8 @@ Public Class Firmwareupdate
         filesize = LOF(1)
         ' 130048 is 1016 blocks of 128 bytes.
         If filesize > 130048 Then
+            ' A refused file is not sent.
+            filename = ""
             MsgBox("Datei zu groß!", 16, "Error")
         End If
         FileClose(1)
@@ -46,11 +48,14 @@ Public Class Firmwareupdate
             SerialPort1.PortName = Form1.SerialPort1.PortName
         End If
         SerialPort1.BaudRate = 19200
+        ' A block that gets no acknowledgement within this time ends the update.
+        SerialPort1.ReadTimeout = 2000
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim counter As Integer
         Dim k As Integer
+        If filename = "" Then Exit Sub
         ' Both forms can use the same port name, and a port can be open only once, so Form1's port
         ' is closed first.
         Form1.SerialPort1.Close()
@@ -93,58 +98,77 @@ Public Class Firmwareupdate
         gesendet = 0
         ' Always sends 1016 blocks of 128 bytes (130048 bytes, equal to the size limit and
         ' ProgressBar1.Maximum), padding past the end of the file with &HFF.
-        For counter = 1 To 1016
-            For k = 1 To 128
-                If gesendet < filesize Then
-                    FileGet(1, data)
-                Else
-                    data = &HFF
-                End If
-                gesendet = gesendet + 1
-                rxbuffer(k) = data
-                ProgressBar1.Value = gesendet
-            Next
-            ' Sends rxbuffer(1) to rxbuffer(128); index 0 is never sent.
-            SerialPort1.Write(rxbuffer, &H1, &H80)
-            Do
-                sleep(10)
-            Loop While SerialPort1.ReadByte <> &H6
-        Next counter
-        FileClose(1)
-        Label2.Text = "Complete"
-        Label2.BackColor = Color.Green
+        Try
+            For counter = 1 To 1016
+                For k = 1 To 128
+                    If gesendet < filesize Then
+                        FileGet(1, data)
+                    Else
+                        data = &HFF
+                    End If
+                    gesendet = gesendet + 1
+                    rxbuffer(k) = data
+                    ProgressBar1.Value = gesendet
+                Next
+                ' Sends rxbuffer(1) to rxbuffer(128); index 0 is never sent.
+                SerialPort1.Write(rxbuffer, &H1, &H80)
+                Do
+                    sleep(10)
+                Loop While SerialPort1.ReadByte <> &H6
+            Next counter
+            Label2.Text = "Complete"
+            Label2.BackColor = Color.Green
+        Catch ex As TimeoutException
+            Label2.Text = "No answer"
+            Label2.BackColor = Color.Red
+        Finally
+            FileClose(1)
+            ' Closed, so that the next update can open it again.
+            SerialPort1.Close()
+        End Try
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim counter As Integer
         Dim k As Integer
         Dim read As Long = 1
+        If filename = "" Then Exit Sub
+        ' Form1's port may be the same port, as in Button2_Click.
+        Form1.SerialPort1.Close()
         SerialPort1.Open()
         Label2.Text = "idle"
         sleep(500)
         Label2.Text = "Send Data"
         Label2.BackColor = Color.Yellow
         FileOpen(1, filename, OpenMode.Binary)
-        For counter = 1 To 1016
-            For k = 1 To 128
-                ' read starts at 1, so this matches gesendet < filesize in the normal update.
-                If read <= filesize Then
-                    FileGet(1, data)
-                Else
-                    data = &HFF
-                End If
-                rxbuffer(k) = data
-                read = read + 1
-            Next
-            SerialPort1.Write(rxbuffer, &H1, &H80)
-            ProgressBar1.Value = read - 1
-            Do
-                sleep(10)
-            Loop While SerialPort1.ReadByte <> &H6
-        Next counter
-        FileClose(1)
-        Label2.Text = "Complete"
-        Label2.BackColor = Color.Green
+        Try
+            For counter = 1 To 1016
+                For k = 1 To 128
+                    ' read starts at 1, so this matches gesendet < filesize in the normal update.
+                    If read <= filesize Then
+                        FileGet(1, data)
+                    Else
+                        data = &HFF
+                    End If
+                    rxbuffer(k) = data
+                    read = read + 1
+                Next
+                SerialPort1.Write(rxbuffer, &H1, &H80)
+                ProgressBar1.Value = read - 1
+                Do
+                    sleep(10)
+                Loop While SerialPort1.ReadByte <> &H6
+            Next counter
+            Label2.Text = "Complete"
+            Label2.BackColor = Color.Green
+        Catch ex As TimeoutException
+            Label2.Text = "No answer"
+            Label2.BackColor = Color.Red
+        Finally
+            FileClose(1)
+            ' Closed, so that the next update can open it again.
+            SerialPort1.Close()
+        End Try
     End Sub
 
     Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -267,8 +267,10 @@ Public Class Form1
     Private Sub ConnectToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ConnectToolStripMenuItem.Click
 
 
-        ' The port is opened only when not connected, but the frame is sent either way.
+        ' The port is opened only when not connected, but the frame is sent either way. The port
+        ' scan may have left the port open on the last port it tried.
         If connected = 0 Then
+            SerialPort1.Close()
             SerialPort1.PortName = ToolStripComboBox1.Text
             SerialPort1.Open()
         End If
@@ -314,21 +316,24 @@ Public Class Form1
 
     ''' <summary>
     ''' Runs on the serial port's worker thread, once per DataReceived event. It blocks on ReadByte
-    ''' until a whole frame is in: 22 bytes, or fewer if the text ends in CR LF. Every byte 85
-    ''' throws away what was collected and starts a new frame, so reading falls back in step on the
-    ''' start marker.
+    ''' until a whole frame is in: 22 bytes, or fewer if the text ends in CR LF. A byte 85 outside
+    ''' a frame throws away what was collected and starts a new frame, so reading falls back in
+    ''' step on the start marker. A frame that started with 85 runs to its 22 bytes, whatever its
+    ''' data bytes hold (85, or 13 then 10).
     ''' </summary>
     Private Sub SerialPort1_DataReceived(sender As Object, e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         Dim x As Byte
+        Dim frame As Boolean = False
 
         Do
             x = SerialPort1.ReadByte
-            If x = 85 Then
+            If x = 85 And Not frame Then
                 rxstring = Chr(x)
+                frame = True
             Else
                 rxstring = rxstring + Chr(x)
             End If
-        Loop While Len(rxstring) <> 22 And Microsoft.VisualBasic.Right(rxstring, 2) <> vbCrLf
+        Loop While Len(rxstring) <> 22 And (frame Or Microsoft.VisualBasic.Right(rxstring, 2) <> vbCrLf)
         ' The handler writes to status labels and other controls straight from the worker thread.
         ' This turns off the cross-thread check that would otherwise throw.
         CheckForIllegalCrossThreadCalls = False
@@ -556,23 +561,23 @@ Public Class Form1
                             Else
 
                                 If rxadresse / 16 Mod 2 = 0 Then
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(5))
+                                    analog_out((y * 16) + 0) = Int(2550 / 130 * RXData(5))
                                     analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(7))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(9))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(11))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(13))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(15))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(17))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(19))
+                                    analog_out((y * 16) + 2) = Int(2550 / 130 * RXData(9))
+                                    analog_out((y * 16) + 3) = Int(2550 / 130 * RXData(11))
+                                    analog_out((y * 16) + 4) = Int(2550 / 130 * RXData(13))
+                                    analog_out((y * 16) + 5) = Int(2550 / 130 * RXData(15))
+                                    analog_out((y * 16) + 6) = Int(2550 / 130 * RXData(17))
+                                    analog_out((y * 16) + 7) = Int(2550 / 130 * RXData(19))
                                 Else
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(5))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(7))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(9))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(11))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(13))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(15))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(17))
-                                    analog_out((y * 16) + 1) = Int(2550 / 130 * RXData(19))
+                                    analog_out((y * 16) + 8) = Int(2550 / 130 * RXData(5))
+                                    analog_out((y * 16) + 9) = Int(2550 / 130 * RXData(7))
+                                    analog_out((y * 16) + 10) = Int(2550 / 130 * RXData(9))
+                                    analog_out((y * 16) + 11) = Int(2550 / 130 * RXData(11))
+                                    analog_out((y * 16) + 12) = Int(2550 / 130 * RXData(13))
+                                    analog_out((y * 16) + 13) = Int(2550 / 130 * RXData(15))
+                                    analog_out((y * 16) + 14) = Int(2550 / 130 * RXData(17))
+                                    analog_out((y * 16) + 15) = Int(2550 / 130 * RXData(19))
 
                                 End If
 

@@ -68,14 +68,13 @@ Public Class IAT
 
     Private Sub PictureBox1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
         Dim aGraphics As Graphics
-        aGraphics = Me.PictureBox1.CreateGraphics
         If e.Button = Windows.Forms.MouseButtons.Left Then
             If e.X > breite Or e.X < 0 Or e.Y < 0 Or e.Y > höhe Then
                 Exit Sub
             End If
-            ' The \ operator rounds 556 / 16 = 34.75 to 35, so e.X = 100 selects point 2 (grid
-            ' cell 3).
-            spalte = e.X \ (breite / 16)
+            ' The nearest point, xstep apart as drawn: e.X = 100 with 37 px selects point 3 (grid
+            ' cell 4).
+            spalte = e.X / xstep
             ' The top edge is 5.00 V and the bottom is 0 V. e.Y = 121 in a 242 px box gives 2.50.
             value = Format(5 - (5 / höhe * e.Y), "0.00")
             ypos(spalte) = e.Y
@@ -83,22 +82,23 @@ Public Class IAT
             ' Refresh repaints the box and erases the previous line. Lines drawn through
             ' CreateGraphics vanish on the next repaint, so the whole curve is redrawn after it.
             PictureBox1.Refresh()
+            aGraphics = Me.PictureBox1.CreateGraphics
             For zz = 0 To 14
                 aGraphics.DrawLine(Pens.Red, zz * xstep, ypos(zz), (zz + 1) * xstep, ypos(zz + 1))
             Next zz
+            aGraphics.Dispose()
         End If
 
     End Sub
 
     Private Sub PictureBox1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
         Dim aGraphics As Graphics
-        aGraphics = Me.PictureBox1.CreateGraphics
         If e.X >= breite Or e.X < 0 Or e.Y < 0 Or e.Y > höhe Then
             Exit Sub
         End If
 
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            spalte = e.X \ (breite / 16)
+            spalte = e.X / xstep
             ' Keeps the index within ypos and grid cells 1 to 16.
             If spalte > 15 Then
                 spalte = 15
@@ -107,9 +107,11 @@ Public Class IAT
             DataGridView1.Rows(1).Cells(spalte + 1).Value = value
             ypos(spalte) = e.Y
             PictureBox1.Refresh()
+            aGraphics = Me.PictureBox1.CreateGraphics
             For zz = 0 To 14
                 aGraphics.DrawLine(Pens.Red, zz * xstep, ypos(zz), (zz + 1) * xstep, ypos(zz + 1))
             Next zz
+            aGraphics.Dispose()
         End If
     End Sub
 

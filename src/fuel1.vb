@@ -214,7 +214,8 @@ Public Class fuel1
         Dim data As UShort
         Dim col, row As Integer
 
-        If (startrow = 0 And endrow > 0) Or (startcol = 0 And endcol > 0) Then
+        ' The rpm header row has no column to fill.
+        If startrow = 0 Or (startcol = 0 And endcol > 0) Then
             MsgBox("Mark only Load or Data Range!", MsgBoxStyle.Information, "Error")
             TextBox1.Text = ""
             TextBox1.Visible = False
@@ -280,7 +281,8 @@ Public Class fuel1
         Dim data As UShort
         Dim row, col As Integer
 
-        If (startrow = 0 And endrow > 0) Or (startcol = 0 And endcol > 0) Then
+        ' An area lies in the map cells only: the headers are not map cells.
+        If startrow = 0 Or startcol = 0 Then
             MsgBox("Mark only Load or Data Range!", MsgBoxStyle.Information, "Error")
             TextBox1.Text = ""
             TextBox1.Visible = False
@@ -352,6 +354,8 @@ Public Class fuel1
 
         Dim data, row, col As Integer
 
+        ' Text that is not a number stays in the box to be corrected.
+        If Asc(e.KeyChar) = 13 And Not IsNumeric(TextBox1.Text) Then Exit Sub
         ' Header edits are written as typed, with no clamp.
         If startrow = 0 Or startcol = 0 Then
 
@@ -386,8 +390,7 @@ Public Class fuel1
 
         Select Case Asc(e.KeyChar)
             Case Asc(vbCr)
-                ' Comparing text with a number converts it, so non-numeric text throws here. The
-                ' limits keep raw values within 64..255.
+                ' The limits keep raw values within 64..255.
                 If TextBox1.Text < -50 Then TextBox1.Text = -50
                 If TextBox1.Text > 99 Then TextBox1.Text = 99
                 For r = startrow To endrow
@@ -491,7 +494,8 @@ Public Class fuel1
         Dim kdata As UShort
         Dim col, row As Integer
 
-        If (startrow = 0 And endrow > 0) Or (startcol = 0 And endcol > 0) Then
+        ' Only map cells are scaled: the headers are not map cells.
+        If startrow = 0 Or startcol = 0 Then
             MsgBox("Mark only Load or Data Range!", MsgBoxStyle.Information, "Error")
             TextBox1.Text = ""
             TextBox1.Visible = False

@@ -39,8 +39,15 @@ Public Class CoolantTests
         Run(Sub() w.TextBox1.Text = "2.5")
         Key(w, ChrW(13))
         Assert.Equal({"2.50", "2.50", "2.50", "0.98"}, {Cell(w, 3), Cell(w, 4), Cell(w, 5), Cell(w, 6)})
-        Assert.Equal(127, Run(Function() Form1Of(w).Water_cal(3)))
+        Assert.Equal(128, Run(Function() Form1Of(w).Water_cal(3)))
+        ' A step outside the range keeps its byte, though its text has two decimals.
+        Assert.Equal(50, Run(Function() Form1Of(w).Water_cal(5)))
         Assert.Equal(2.5, Curve(w)(4))
+        ' An empty box changes nothing.
+        Mark(w, 3, 1, 3, 1)
+        Run(Sub() w.TextBox1.Text = "")
+        Key(w, ChrW(13))
+        Assert.Equal("2.50", Cell(w, 3))
     End Sub
 
     <Fact>
@@ -71,6 +78,10 @@ Public Class CoolantTests
         Assert.Equal({"1.25", "1.50", "1.75"}, {Cell(w, 3), Cell(w, 4), Cell(w, 5)})
         Assert.Equal(76, Run(Function() Form1Of(w).Water_cal(3)))
         Assert.Equal(1.75, Curve(w)(4))
+        ' The label column has no values to fill.
+        Mark(w, 0, 1, 0, 1)
+        Post(Sub() w.CalcRowToolStripMenuItem.PerformClick())
+        Answer("Error", "OK")
     End Sub
 
     Private Shared Function Form1Of(w As Coolant) As Form1

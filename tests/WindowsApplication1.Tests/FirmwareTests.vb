@@ -53,11 +53,31 @@ Public Class FirmwareTests
     End Sub
 
     <Fact>
-    Public Sub FileOverTheLimitIsRefused()
-        Dim w As Firmwareupdate = OpenWindow(NewForm1())
-        Load(w, BinFile(130049))
-        Answer("Error", "OK")
-        Run(Sub() w.Close())
+    Public Sub FileOverTheLimitIsRefusedAndNotSent()
+        Using unit As New UnitStandIn()
+            Dim w As Firmwareupdate = OpenWindow(unit.Connect())
+            Load(w, BinFile(130049))
+            Answer("Error", "OK")
+            Post(Sub() w.Button2.PerformClick())
+            Assert.Equal("", Run(Function() w.Label2.Text))
+            Assert.False(File.Exists(unit.Folder & "/firmware.bin"))
+            Run(Sub() w.Close())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UpdateWithoutAnAnswerEndsAndCanStartAgain()
+        Using unit As New UnitStandIn()
+            Dim w As Firmwareupdate = OpenWindow(unit.Connect())
+            Load(w, BinFile(1000))
+            unit.Freeze()
+            For attempt = 1 To 2
+                Run(Sub() w.Label2.Text = "")
+                Post(Sub() w.Button2.PerformClick())
+                Assert.True(WaitFor(Function() w.Label2.Text = "No answer"))
+            Next
+            Run(Sub() w.Close())
+        End Using
     End Sub
 
     <Fact>

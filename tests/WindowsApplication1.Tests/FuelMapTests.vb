@@ -23,6 +23,10 @@ Public Class FuelMapTests
         TypeInto(w, 2, 2, 2, 2, "-80")
         Assert.Equal("-50", Cells(w, 2, 2, 2)(0))
         Assert.Equal(64, Run(Function() f.Fuelmap(17)))
+        ' Text that is not a number changes nothing.
+        TypeInto(w, 2, 2, 2, 2, "abc")
+        Assert.Equal("-50", Cells(w, 2, 2, 2)(0))
+        Assert.Equal(64, Run(Function() f.Fuelmap(17)))
     End Sub
 
     <Fact>
@@ -103,6 +107,18 @@ Public Class FuelMapTests
         Answer("Error", "OK")
         Assert.Equal({"1000", "0", "0", "40"}, Run(Function() Enumerable.Range(0, 4).Select(Function(r) CStr(w.DataGridView1.Rows(r).Cells(2).Value)).ToArray()))
         Assert.Equal(128, Run(Function() f.Fuelmap(17)))
+        ' A header alone is no area, no column and no map cell to scale.
+        Mark(w, 0, 2, 0, 5)
+        Post(Sub() w.CalculateAreaToolStripMenuItem.PerformClick())
+        Answer("Error", "OK")
+        Mark(w, 2, 0, 5, 0)
+        Post(Sub() w.CalculateColToolStripMenuItem.PerformClick())
+        Answer("Error", "OK")
+        Post(Sub() w.PercentageChangeToolStripMenuItem.PerformClick())
+        Answer("Error", "OK")
+        Assert.Equal({"30", "40", "50", "60"}, Run(Function() Enumerable.Range(2, 4).Select(Function(r) CStr(w.DataGridView1.Rows(r).Cells(0).Value)).ToArray()))
+        Assert.Equal({"1000", "1500", "2000", "2500"}, Cells(w, 0, 2, 5))
+        Assert.Equal(255, Run(Function() f.Fuelmap.Count(Function(b) b = 128)))
     End Sub
 
 End Class

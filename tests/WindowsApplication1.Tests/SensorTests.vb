@@ -26,6 +26,9 @@ Public Class SensorTests
         Handle(w, "PictureBox1_MouseMove", New MouseEventArgs(MouseButtons.Left, 0, width - 1, height, 0))
         Handle(w, "PictureBox1_MouseDown", New MouseEventArgs(MouseButtons.Left, 1, width \ 2, height \ 2, 0))
         Assert.Equal({"5", "0", "2.5"}, Run(Function() {CStr(w.DataGridView1.Rows(1).Cells(1).Value), CStr(w.DataGridView1.Rows(1).Cells(16).Value), CStr(w.DataGridView1.Rows(1).Cells(9).Value)}))
+        ' A press just left of point 3, as the points are drawn, sets point 3 (cell 4).
+        Handle(w, "PictureBox1_MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 3 * CInt(width / 15) - 10, 0, 0))
+        Assert.Equal({"0", "5"}, Run(Function() {CStr(w.DataGridView1.Rows(1).Cells(3).Value), CStr(w.DataGridView1.Rows(1).Cells(4).Value)}))
     End Sub
 
 End Class

@@ -50,6 +50,11 @@ Friend Class UnitStandIn
         Assert.True(WaitFor(Function() f.ToolStripStatusLabel2.Text.StartsWith("Stand-in unit")))
     End Sub
 
+    ''' <summary>The unit stops answering, as a hung unit does: its end of the line stays open.</summary>
+    Public Sub Freeze()
+        Process.Start("kill", "-STOP " & processes(1).Id).WaitForExit()
+    End Sub
+
     ''' <summary>The unit's memory (addresses 576 to 2623), as Make permanent saves it.</summary>
     Public Function Memory(f As Form1) As Byte()
         File.Delete(Folder & "/eeprom.bin")

@@ -31,6 +31,46 @@ Public Class UnitTests
     End Sub
 
     <Fact>
+    Public Sub ReadDataTakesAMapByte85AndFillsTheAnalogOutTable()
+        Using unit As New UnitStandIn()
+            Dim f As Form1 = unit.Connect()
+            Run(Sub()
+                    ' 85 is the start mark of a frame too.
+                    f.Fuelmap(17) = 85
+                    f.Airflowtype = 1
+                    f.WriteDataToolStripMenuItem.PerformClick()
+                End Sub)
+            Assert.True(WaitFor(Function() f.ToolStripStatusLabel3.Text = "Write Data Complete"))
+            Threading.Thread.Sleep(300)
+            Run(Sub()
+                    Array.Clear(f.Fuelmap, 0, 256)
+                    f.ReadDataToolStripMenuItem.PerformClick()
+                End Sub)
+            Assert.True(WaitFor(Function() f.ToolStripStatusLabel3.Text = "Read Data Complete"))
+            Run(Sub()
+                    Assert.Equal({128, 85, 128}, {f.Fuelmap(16), f.Fuelmap(17), f.Fuelmap(18)})
+                    ' With Airflowtype 1 the airflow blocks fill the analog out table, each entry
+                    ' from the high byte of its word: 12500 gives Int(2550 / 130 * 48).
+                    Assert.All(f.analog_out.Take(256), Sub(v) Assert.Equal(941, v))
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConnectWhileTheScanHoldsThePortOpensItAgain()
+        ' A unit in recovery does not answer the probe, so the scan leaves its port open.
+        Using unit As New UnitStandIn("--recovery")
+            Dim f As Form1 = NewForm1()
+            Assert.True(WaitFor(Function() f.SerialPort1.IsOpen And f.SerialPort1.PortName = "/dev/ttyUSB0"))
+            Run(Sub()
+                    f.ToolStripComboBox1.Text = "/dev/ttyUSB0"
+                    f.ConnectToolStripMenuItem.PerformClick()
+                    Assert.True(f.SerialPort1.IsOpen)
+                End Sub)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ConnectProbesTheUnitAgain()
         Using unit As New UnitStandIn()
             Dim f As Form1 = unit.Connect()
