@@ -89,6 +89,8 @@ Public Class Airflowout
         If Asc(e.KeyChar) <> 13 Then Exit Sub
         ' The step headers are not edited here.
         If startrow = 0 Or startcol = 0 Then Exit Sub
+        ' Text that is not a number stays in the box to be corrected.
+        If Not IsNumeric(TextBox1.Text) Then Exit Sub
 
         For r = startrow To endrow
             For c = startcol To endcol

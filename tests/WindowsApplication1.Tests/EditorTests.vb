@@ -66,6 +66,9 @@ Public Class EditorTests
                 Assert.Equal(12500, f.Airflow(16 + 4))
                 Assert.Equal("25", CStr(w.DataGridView1.Rows(2).Cells(3).Value))
             End Sub)
+        ' Text that is not a number changes nothing.
+        TypeInto(w, 3, 2, 3, 2, "abc")
+        Assert.Equal(10000, Run(Function() f.Airflow(16 + 2)))
     End Sub
 
     <Fact>
