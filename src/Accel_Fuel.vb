@@ -13,7 +13,7 @@ Public Class Accel_Fuel
         MinimumSize = Size
         MaximumSize = Size
 
-        TextBox1.Text = Form1.tps_filer
+        TextBox1.Text = Form1.tps_filter
         TextBox2.Text = Form1.tps_faktor
         TextBox3.Text = Form1.map_filter
         TextBox4.Text = Form1.map_faktor
@@ -21,7 +21,7 @@ Public Class Accel_Fuel
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Form1.tps_filer = CByte(TextBox1.Text)
+        Form1.tps_filter = CByte(TextBox1.Text)
         Form1.tps_faktor = CByte(TextBox2.Text)
         Form1.map_filter = CByte(TextBox3.Text)
         Form1.map_faktor = CByte(TextBox4.Text)

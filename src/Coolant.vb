@@ -21,7 +21,7 @@ Public Class Coolant
     Private inc_dec As Boolean = False
 
 
-    Private Sub Sensors_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Coolant_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Min and max equal to the current size keep the window at a fixed size.
         Me.MinimumSize = Me.Size
@@ -244,7 +244,7 @@ Public Class Coolant
         Dim t As Single
         Dim endval As Single
         Dim startval As Single
-        Dim step_addr As Single
+        Dim interval As Single
         For j = startrow To endrow
             startval = DataGridView1.Rows(j).Cells(startcol).Value
             endval = DataGridView1.Rows(j).Cells(endcol).Value
@@ -252,11 +252,11 @@ Public Class Coolant
             ' example, 1.00 in column 2 and 2.00 in column 6 give a step of 0.25, and columns 3..5
             ' get 1.25, 1.50 and 1.75. With one column selected the Single division gives Infinity
             ' or NaN, but the inner loop then runs no times.
-            step_addr = (endval - startval) / (endcol - startcol)
-            t = startval + step_addr
+            interval = (endval - startval) / (endcol - startcol)
+            t = startval + interval
             For i = startcol + 1 To endcol - 1
                 DataGridView1.Rows(j).Cells(i).Value = Format(t, "0.00")
-                t += step_addr
+                t += interval
             Next
         Next
         Chart1.Series("Series1").Points.Clear()

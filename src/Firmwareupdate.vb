@@ -9,7 +9,7 @@ Public Class Firmwareupdate
     Dim txdata(22) As Byte
     Dim rxdata As Byte
     Dim data As Byte
-    Public rxbuffer(128) As Byte
+    Public txbuffer(128) As Byte
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim OpenFileDialog As New OpenFileDialog()
@@ -107,11 +107,11 @@ Public Class Firmwareupdate
                         data = &HFF
                     End If
                     gesendet = gesendet + 1
-                    rxbuffer(k) = data
+                    txbuffer(k) = data
                     ProgressBar1.Value = gesendet
                 Next
-                ' Sends rxbuffer(1) to rxbuffer(128); index 0 is never sent.
-                SerialPort1.Write(rxbuffer, &H1, &H80)
+                ' Sends txbuffer(1) to txbuffer(128); index 0 is never sent.
+                SerialPort1.Write(txbuffer, &H1, &H80)
                 Do
                     sleep(10)
                 Loop While SerialPort1.ReadByte <> &H6
@@ -150,10 +150,10 @@ Public Class Firmwareupdate
                     Else
                         data = &HFF
                     End If
-                    rxbuffer(k) = data
+                    txbuffer(k) = data
                     read = read + 1
                 Next
-                SerialPort1.Write(rxbuffer, &H1, &H80)
+                SerialPort1.Write(txbuffer, &H1, &H80)
                 ProgressBar1.Value = read - 1
                 Do
                     sleep(10)

@@ -45,7 +45,7 @@ Public Class Form1
     Public analog_out(256) As UInt16
     Public tps_faktor As Byte = 0
     Public map_faktor As Byte = 0
-    Public tps_filer As Byte = 0
+    Public tps_filter As Byte = 0
     Public map_filter As Byte = 0
     Public leanout As Byte = 1
     Public tps_time As Byte = 1
@@ -63,7 +63,7 @@ Public Class Form1
     Public updatescale As Byte
     Public log As Byte = 0
     Public loadtypename() As String = {"TPS / %", "MAP / kPa", "Analog#3 / mV", "Karman Vortex / Hz"}
-    Public manauladjust = 128
+    Public manualadjust = 128
     Public tps_min As Byte = 0 '576
     Public tps_max As Byte = 255 '577
     Public Lambda_min As Byte = 100 '578
@@ -455,7 +455,7 @@ Public Class Form1
 
                             Injektor_channels = RXData(7)
                             Activemaps = RXData(8)
-                            tps_filer = RXData(9)
+                            tps_filter = RXData(9)
                             tps_faktor = RXData(10)
                             map_filter = RXData(11)
                             map_faktor = RXData(12)
@@ -790,7 +790,7 @@ Public Class Form1
 
 
         Activemaps = br.ReadByte()
-        tps_filer = br.ReadByte()
+        tps_filter = br.ReadByte()
         tps_faktor = br.ReadByte()
         ' This byte is written from leanout and is read back into both tps_time and leanout.
         tps_time = br.ReadByte()
@@ -962,7 +962,7 @@ Public Class Form1
         bw.Write(Injektor_channels)
 
         bw.Write(Activemaps)
-        bw.Write(tps_filer)
+        bw.Write(tps_filter)
         bw.Write(tps_faktor)
         bw.Write(leanout)
         bw.Write(map_filter)
@@ -1088,7 +1088,7 @@ Public Class Form1
                     settings(2) = Zylinder
                     settings(3) = Injektor_channels
                     settings(4) = Activemaps
-                    settings(5) = tps_filer
+                    settings(5) = tps_filter
                     settings(6) = tps_faktor
                     settings(7) = map_filter
                     settings(8) = map_faktor

@@ -10,8 +10,8 @@ Public Class IAT
     Dim spalte As Integer
     Dim value As Single
 
-    Private Sub Sensors_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim row, yy, xx, zz As Integer
+    Private Sub IAT_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim col, yy, xx, zz As Integer
 
         ' Fixing the size keeps the picture box at its designer size, which höhe and breite
         ' capture only once at load.
@@ -26,10 +26,10 @@ Public Class IAT
             .AllowUserToAddRows = False
             .AllowUserToDeleteRows = False
             .AllowUserToOrderColumns = False
-            For row = 0 To 16
-                DataGridView1.Columns.Add("row" & Str(row), row)
-                .Columns(row).Width = 30
-            Next row
+            For col = 0 To 16
+                DataGridView1.Columns.Add("row" & Str(col), col)
+                .Columns(col).Width = 30
+            Next col
             .Columns(0).Width = 60
             DataGridView1.Rows.Add(2)
             DataGridView1.Rows(1).Cells(0).Style.BackColor = Color.Gray

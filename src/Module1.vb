@@ -210,7 +210,7 @@ Module Module1
         datenbuffer(2) = Form1.Zylinder
         datenbuffer(3) = Form1.Injektor_channels
         datenbuffer(4) = Form1.Activemaps
-        datenbuffer(5) = Form1.tps_filer
+        datenbuffer(5) = Form1.tps_filter
         datenbuffer(6) = Form1.tps_faktor
         datenbuffer(7) = Form1.map_filter
         datenbuffer(8) = Form1.map_faktor

@@ -35,9 +35,9 @@ Public Class fuel1
             GroupBox1.Enabled = False
         End If
         Me.Text = Me.Text & Form1.loadtypename(Form1.Loadtype)
-        TrackBar1.Value = Form1.manauladjust
+        TrackBar1.Value = Form1.manualadjust
         ' Example: 128 / 1.28 - 100 = 0 %. The track bar range 64..192 shows as -50 % to +50 %.
-        TextBox2.Text = Int(Form1.manauladjust / 1.28) - 100 & " %"
+        TextBox2.Text = Int(Form1.manualadjust / 1.28) - 100 & " %"
         Form1.childs = Form1.childs Or 1
         With DataGridView1
             DataGridView1.ColumnHeadersVisible = 0
@@ -457,14 +457,14 @@ Public Class fuel1
     ''' Sends a live trim without changing Fuelmap. Example: the value 160 shows as 25 %.
     ''' </summary>
     Private Sub TrackBar1_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrackBar1.Scroll
-        Form1.manauladjust = TrackBar1.Value
+        Form1.manualadjust = TrackBar1.Value
         TextBox2.Text = Int(TrackBar1.Value / 1.28) - 100 & " %"
         If Form1.connected = 1 Then
             txdata(0) = Asc("U")
             txdata(1) = 3            'CMT
             txdata(2) = 0
             txdata(3) = 0
-            txdata(4) = Form1.manauladjust            'Value
+            txdata(4) = Form1.manualadjust            'Value
             txdata(5) = 0
             txdata(6) = 0
             txdata(7) = 0

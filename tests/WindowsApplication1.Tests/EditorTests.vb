@@ -48,7 +48,7 @@ Public Class EditorTests
                 w.TextBox1.Text = "7"
                 w.TextBox5.Text = "3"
                 w.Button1.PerformClick()
-                Assert.Equal(7, f.tps_filer)
+                Assert.Equal(7, f.tps_filter)
                 Assert.Equal(3, f.leanout)
             End Sub)
     End Sub
