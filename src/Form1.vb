@@ -412,12 +412,10 @@ Public Class Form1
 
 
                     ToolStripStatusLabel2.Text = Trim(device)
-                    Dim answer
                     ' The answer is only stored in appaction, and Timer1 then starts readunit on
                     ' the UI thread. readunit waits for rx, which this handler sets only as it
                     ' returns, so calling readunit from here would never finish.
-                    answer = MsgBox("Read Data from unit?", MsgBoxStyle.YesNo, "Question")
-                    If answer = MsgBoxResult.Yes Then appaction = "readdata"
+                    If MsgBox("Read Data from unit?", MsgBoxStyle.YesNo, "Question") = MsgBoxResult.Yes Then appaction = "readdata"
 
                 Case Is = 12
 
@@ -522,7 +520,7 @@ Public Class Form1
                             zeile = Int((rxadresse - 672) / 16)
                             Dim k As Integer
                             For k = 0 To 15
-                                Fuelmap((zeile * 16) + k) = Int(RXData(4 + k))
+                                Fuelmap((zeile * 16) + k) = RXData(4 + k)
                             Next k
 
                         Case 928 To 1439

@@ -40,13 +40,13 @@ Public Class fuel1
         TextBox2.Text = Int(Form1.manualadjust / 1.28) - 100 & " %"
         Form1.childs = Form1.childs Or 1
         With DataGridView1
-            DataGridView1.ColumnHeadersVisible = 0
-            DataGridView1.RowHeadersVisible = 0
-            .AllowUserToResizeColumns = 0
-            .AllowUserToResizeRows = 0
-            .AllowUserToAddRows = 0
-            .AllowUserToDeleteRows = 0
-            .AllowUserToOrderColumns = 0
+            DataGridView1.ColumnHeadersVisible = False
+            DataGridView1.RowHeadersVisible = False
+            .AllowUserToResizeColumns = False
+            .AllowUserToResizeRows = False
+            .AllowUserToAddRows = False
+            .AllowUserToDeleteRows = False
+            .AllowUserToOrderColumns = False
 
             ' 17 columns and 17 rows: index 0 of each holds the step headers, 1..16 the map.
             For cindex = 0 To 16
@@ -352,7 +352,7 @@ Public Class fuel1
     Private Sub TextBox1_KeyPress(ByVal sender As Object, _
                                ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
 
-        Dim data, row, col As Integer
+        Dim data, col As Integer
 
         ' Text that is not a number stays in the box to be corrected.
         If Asc(e.KeyChar) = 13 And Not IsNumeric(TextBox1.Text) Then Exit Sub
@@ -517,7 +517,7 @@ Public Class fuel1
                 data = Int(data * factor)
                 If data > 99 Then data = 99
                 If data < -50 Then data = -50
-                DataGridView1.Rows(r).Cells(c).Value = Int(data)
+                DataGridView1.Rows(r).Cells(c).Value = data
                 kdata = Int((DataGridView1.Rows(r).Cells(c).Value + 100) * 1.28)
                 Form1.Fuelmap((r - 1) * 16 + c - 1) = kdata
                 DataGridView1.Rows(r).Cells(c).Style.BackColor = System.Drawing.Color.FromArgb(kdata, 255 - kdata, 0)
