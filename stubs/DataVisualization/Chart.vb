@@ -92,7 +92,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Private Sub DrawArea(g As Graphics, area As ChartArea, s As Series, plot As Rectangle)
             Dim pts(s.Points.Count - 1) As PointF
             For i = 0 To s.Points.Count - 1
-                pts(i) = New PointF(Scale(s.Points(i).XValue, area.AxisX, plot.Left, plot.Right), Scale(s.Points(i).YValues(0), area.AxisY, plot.Bottom, plot.Top))
+                pts(i) = New PointF(ToPixel(s.Points(i).XValue, area.AxisX, plot.Left, plot.Right), ToPixel(s.Points(i).YValues(0), area.AxisY, plot.Bottom, plot.Top))
             Next
             For i = 0 To pts.Length - 2
                 Using fill As New SolidBrush(s.Points(i).Color)
@@ -106,7 +106,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             End If
         End Sub
 
-        Private Shared Function Scale(v As Double, axis As Axis, from As Integer, [to] As Integer) As Single
+        Private Shared Function ToPixel(v As Double, axis As Axis, from As Integer, [to] As Integer) As Single
             Return CSng(from + (v - axis.Minimum) / (axis.Maximum - axis.Minimum) * ([to] - from))
         End Function
     End Class
