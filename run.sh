@@ -19,6 +19,9 @@ case $mode in
     # The tests start unit stand-ins of their own. The run has a PID namespace of its own, whose
     # processes all end when it ends; their port goes with them.
     trap 'rm -f /dev/ttyUSB0' EXIT
+    # Mono's file dialog opens in the folder it last closed in, and where that is gone (as each
+    # test's unit folder is) in the desktop folder: here the temp folder, which exists.
+    export XDG_DESKTOP_DIR=${TMPDIR:-/tmp}
     display unshare --pid --kill-child --mount-proc dotnet test tests/WindowsApplication1.Tests "$@" ;;
   start)
     dotnet build -nologo -v q stubs/SerialHost
