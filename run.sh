@@ -22,7 +22,8 @@ case $mode in
     # Mono's file dialog opens in the folder it last closed in, and where that is gone (as each
     # test's unit folder is) in the desktop folder: here the temp folder, which exists.
     export XDG_DESKTOP_DIR=${TMPDIR:-/tmp}
-    display unshare --pid --kill-child --mount-proc dotnet test tests/WindowsApplication1.Tests "$@" ;;
+    # Normal verbosity shows what the test host writes, such as an exception in the tests' loop.
+    display unshare --pid --kill-child --mount-proc dotnet test tests/WindowsApplication1.Tests --logger "console;verbosity=normal" "$@" ;;
   start)
     dotnet build -nologo -v q stubs/SerialHost
     dotnet build -nologo -v q stubs/Unit

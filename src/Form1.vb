@@ -21,8 +21,8 @@ Public Class Form1
     ''' </summary>
     Public weiter As Integer = -1
     ''' <summary>
-    ''' Set to 1 by the receive handler after every frame. readunit clears it before each request
-    ''' and waits for it.
+    ''' Set to 1 by the receive handler after every frame but live data. readunit clears it before
+    ''' each request and waits for it.
     ''' </summary>
     Public rx As Byte = 0
     Public weiter_alt As Integer = -1
@@ -614,14 +614,15 @@ Public Class Form1
             ' send the next block.
             weiter = weiter + 1
         End If
-        ' rx is set for every frame, decoded or not, and readunit waits on it.
-        rx = 1
+        ' rx is set for every frame, decoded or not, and readunit waits on it; not while the last
+        ' decoded frame is live data, which answers no request.
+        If rxcommand <> 255 Then rx = 1
 
     End Sub
 
     ''' <summary>
     ''' Reads every 16-byte block from 576 to 1616, one request at a time, 66 requests in all. Each
-    ''' request waits for the next received frame, and any frame counts, whatever its address.
+    ''' request waits for the next received frame that is not live data, whatever its address.
     ''' Blocks from 1440 to 1600 are requested but match no case in the receive handler.
     ''' </summary>
     Private Sub readunit()
@@ -636,8 +637,8 @@ Public Class Form1
 
         z = 576
         Do
-            Sram_lesen(z)
             rx = 0
+            Sram_lesen(z)
             Do
                 ' This loop ends only when the receive handler sets rx to 1 after a frame arrives.
                 Application.DoEvents()

@@ -13,6 +13,9 @@ Friend Module Ui
     Private Sub Start()
         If host IsNot Nothing Then Return
         SerialHost.DataReceivedPump.Start()
+        ' An exception that Mono throws in the loop (seen: in painting) goes to the test output;
+        ' without a handler Mono ends the loop, and every later Run waits forever.
+        AddHandler Application.ThreadException, Sub(sender, e) Console.Error.WriteLine(e.Exception)
         Dim ready As New ManualResetEvent(False)
         Dim t As New Thread(Sub()
                                 host = New Control()

@@ -10,6 +10,8 @@ Friend Class UnitStandIn
 
     Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "unit-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly processes As New List(Of Process)
+    ''' <summary>The current folder before this unit's, given back before this one is deleted.</summary>
+    Private ReadOnly before As String = Directory.GetCurrentDirectory()
 
     Public Sub New(ParamArray args As String())
         ' No main window of an earlier test may find this unit first.
@@ -71,6 +73,7 @@ Friend Class UnitStandIn
             p.WaitForExit()
         Next
         File.Delete("/dev/ttyUSB0")
+        Directory.SetCurrentDirectory(before)
         Directory.Delete(Folder, True)
     End Sub
 End Class

@@ -58,15 +58,31 @@ Public Class UnitTests
 
     <Fact>
     Public Sub ConnectWhileTheScanHoldsThePortOpensItAgain()
-        ' A unit in recovery does not answer the probe, so the scan leaves its port open.
+        ' A unit in recovery does not answer the probe, so the scan leaves its port open. It may
+        ' hold it open only while it waits for an answer, where it lets messages in: a timer of
+        ' the test's clicks Connect then, as a person's click would be taken then.
         Using unit As New UnitStandIn("--recovery")
             Dim f As Form1 = NewForm1()
-            Assert.True(WaitFor(Function() f.SerialPort1.IsOpen And f.SerialPort1.PortName = "/dev/ttyUSB0"))
+            Dim result As Object = Nothing
             Run(Sub()
-                    f.ToolStripComboBox1.Text = "/dev/ttyUSB0"
-                    f.ConnectToolStripMenuItem.PerformClick()
-                    Assert.True(f.SerialPort1.IsOpen)
+                    Dim t As New Timer With {.Interval = 1}
+                    AddHandler t.Tick, Sub()
+                                           If Not (f.SerialPort1.IsOpen And f.SerialPort1.PortName = "/dev/ttyUSB0") Then Return
+                                           t.Stop()
+                                           ' Mono ends its loop on an exception in a tick: it is kept for the test.
+                                           Try
+                                               f.ToolStripComboBox1.Text = "/dev/ttyUSB0"
+                                               f.ConnectToolStripMenuItem.PerformClick()
+                                               result = f.SerialPort1.IsOpen
+                                           Catch ex As Exception
+                                               result = ex
+                                           End Try
+                                       End Sub
+                    AddHandler f.Disposed, Sub() t.Dispose()
+                    t.Start()
                 End Sub)
+            Assert.True(WaitFor(Function() result IsNot Nothing))
+            Assert.Equal(True, result)
         End Using
     End Sub
 
